@@ -89,6 +89,24 @@ Module General_Functions
     End Function
 #End Region
 
+#Region "CreateTransFromDC"
+    Public Function CreateTransFromDC(ByVal hDC As IntPtr, ByVal lWidth As Integer, ByVal lHeight As Integer) As ESRI.ArcGIS.Display.IDisplayTransformation
+        'PURPOSE:    RETURN A TRANSFORMATION FOR DRAWING INTO A BITMAP OF THE GIVEN SIZE
+        ' The visible bounds and the device frame both span the bitmap, so one unit is one pixel.
+        Dim pEnv As ESRI.ArcGIS.Geometry.IEnvelope = New ESRI.ArcGIS.Geometry.Envelope()
+        pEnv.PutCoords(0, 0, lWidth, lHeight)
+        Dim deviceRect As ESRI.ArcGIS.Display.tagRECT
+        deviceRect.right = lWidth
+        deviceRect.bottom = lHeight
+        Dim pTrans As ESRI.ArcGIS.Display.IDisplayTransformation = New ESRI.ArcGIS.Display.DisplayTransformation()
+        pTrans.VisibleBounds = pEnv
+        pTrans.DeviceFrame = deviceRect
+        ' 88 is LOGPIXELSX, the device's dots per inch across.
+        pTrans.Resolution = GetDeviceCaps(hDC, 88)
+        Return pTrans
+    End Function
+#End Region
+
 #Region "CreateSymShape"
     Public Function CreateSymShape(ByVal pSymbol As ESRI.ArcGIS.Display.ISymbol, ByVal pEnvelope As ESRI.ArcGIS.Geometry.IEnvelope) As ESRI.ArcGIS.Geometry.IGeometry
         'PURPOSE:    RETURN AN ESRI GEOMETRY USED TO DISPLAY A SYMBOL IN AN IMAGE
