@@ -432,7 +432,6 @@ Public Class AnchorPropertyPage
 
     Private Sub PopulateForm()
         ' Populate the element list box with all element names in the page layout.
-        Dim pType As Type
         Dim pObj As Object
         Dim pApp As IApplication
         Dim pElement As IElement
@@ -445,8 +444,7 @@ Public Class AnchorPropertyPage
 
         ' AppRef returns the running application, so the page can reach the current document
         ' without being passed it.
-        pType = Type.GetTypeFromProgID("esriFramework.AppRef")
-        pObj = Activator.CreateInstance(pType)
+        pObj = CreateObject("esriFramework.AppRef")
         pApp = DirectCast(pObj, IApplication)
         pMxDoc = DirectCast(pApp.Document, IMxDocument)
 
@@ -858,7 +856,6 @@ SkipTestingFrameForMapSeries:
 
 
         ' Determine pagesize
-        Dim pType As Type
         Dim pObj As Object
         Dim pApp As IApplication
         Dim pAV As IActiveView
@@ -867,8 +864,7 @@ SkipTestingFrameForMapSeries:
         Dim XDist As Double
         Dim YDist As Double
 
-        pType = Type.GetTypeFromProgID("esriFramework.AppRef")
-        pObj = Activator.CreateInstance(pType)
+        pObj = CreateObject("esriFramework.AppRef")
         pApp = DirectCast(pObj, IApplication)
         pMxDoc = DirectCast(pApp.Document, IMxDocument)
         pAV = pMxDoc.ActiveView
@@ -975,14 +971,12 @@ SkipTestingFrameForMapSeries:
     ''' </summary>
     Private Function GetXYDistanceFromElement(ByRef IsPrimary As Boolean) As IPoint
 
-        Dim pType As Type
         Dim pObj As Object
         Dim pApp As IApplication
         Dim pMxDoc As IMxDocument
         Dim pAV As IActiveView
 
-        pType = Type.GetTypeFromProgID("esriFramework.AppRef")
-        pObj = Activator.CreateInstance(pType)
+        pObj = CreateObject("esriFramework.AppRef")
         pApp = DirectCast(pObj, IApplication)
         pMxDoc = DirectCast(pApp.Document, IMxDocument)
 
@@ -1275,11 +1269,9 @@ SkipTestingFrameForMapSeries:
         m_bIsValidMapSeriesFrame = False
         Dim pTmpElement As IElement
 
-        Dim pType As Type
         Dim pObj As Object
         Dim pApp As IApplication
-        pType = Type.GetTypeFromProgID("esriFramework.AppRef")
-        pObj = Activator.CreateInstance(pType)
+        pObj = CreateObject("esriFramework.AppRef")
         pApp = DirectCast(pObj, IApplication)
 
         If m_sAnchorType = "Layout" Then

@@ -115,14 +115,12 @@ Public Class DalsaLioManager
             ' to run until this method succeeds.
             m_bAnchorSet = False
 
-            Dim oType As Type
             Dim oObject As Object
             Dim pApplication As esriFramework.IApplication
             Dim pMxDoc As esriArcMapUI.IMxDocument
 
             ' Get handle on MxDocument
-            oType = Type.GetTypeFromProgID("esriFramework.AppRef")
-            oObject = Activator.CreateInstance(oType)
+            oObject = CreateObject("esriFramework.AppRef")
             pApplication = oObject
             pMxDoc = pApplication.Document
 
@@ -413,14 +411,12 @@ Public Class DalsaLioManager
             Exit Function
         Else
 
-            Dim oType As Type
             Dim oObject As Object
             Dim pApplication As esriFramework.IApplication
             Dim pMxDoc As esriArcMapUI.IMxDocument
 
             ' Get handle on MxDocument
-            oType = Type.GetTypeFromProgID("esriFramework.AppRef")
-            oObject = Activator.CreateInstance(oType)
+            oObject = CreateObject("esriFramework.AppRef")
             pApplication = oObject
             pMxDoc = pApplication.Document
 
@@ -852,7 +848,6 @@ Public Class DalsaLioManager
         'Mods         : Updated to allow for work with both point and polygon anchor
         '               elements
         '**************************************************************************
-        Dim pType As Type
         Dim pObject As Object
         Dim pApp As esriFramework.IApplication
         Dim pMxDoc As esriArcMapUI.IMxDocument
@@ -866,8 +861,7 @@ Public Class DalsaLioManager
         Dim pPage As esriCarto.IPage
         Dim pPolygon As esriGeometry.IPolygon
 
-        pType = Type.GetTypeFromProgID("esriFramework.AppRef")
-        pObject = Activator.CreateInstance(pType)
+        pObject = CreateObject("esriFramework.AppRef")
         pApp = pObject
         pMxDoc = pApp.Document
         pActiveView = pMxDoc.ActiveView
@@ -972,7 +966,6 @@ Public Class DalsaLioManager
         'Mods         : Updated to allow for work with both point and polygon anchor
         '               elements
         '**************************************************************************
-        Dim pType As Type
         Dim pObject As Object
         Dim pApp As esriFramework.IApplication
         Dim pMxDoc As esriArcMapUI.IMxDocument
@@ -984,8 +977,7 @@ Public Class DalsaLioManager
         Dim pEnv2 As esriGeometry.IEnvelope
         Dim pPolygon As esriGeometry.IPolygon
 
-        pType = Type.GetTypeFromProgID("esriFramework.AppRef")
-        pObject = Activator.CreateInstance(pType)
+        pObject = CreateObject("esriFramework.AppRef")
         pApp = pObject
         pMxDoc = pApp.Document
         pActiveView = pMxDoc.ActiveView

@@ -20,4 +20,10 @@ Public Class ManagerTests
         Assert.IsTrue(m_Manager.IsAnchorElement(m_Host.Title))
         Assert.IsFalse(m_Manager.IsAnchorElement(m_Host.Logo))
     End Sub
+
+    <Test>
+    Public Sub CanAnchorToANamedElementThatExists()
+        HostDocument.AnchorSettings(m_Host.Title, "AnchorType", "NamedElement", "ElementName", "Logo")
+        Assert.IsTrue(m_Manager.CanAnchor(m_Host.Title))
+    End Sub
 End Class
