@@ -273,8 +273,7 @@ Module General_Functions
             pElement = pGeoDiv.Next()
         Loop
 
-        ' Raises an error instead of returning Nothing when no element has the name.
-        If Not bFound Then Err.Raise(-2147220991, "GeneralFunctions.FindElementByName", "Dlement Not found.")
+        ' Returns Nothing when no element has the name; the callers test for that.
         FindElementByName = pFoundElement
     End Function
 #End Region

@@ -31,7 +31,7 @@ Public Class HostDocument
                                           Place(New TextElement With {.Name = "MlcAdjacentPageListing 1"}, 0, 9, 1, 10)}
             pLayout.AddElement(pElement, 0)
         Next
-        For Each pValues As Object() In {New Object() {0.5, -0.25}, New Object() {DBNull.Value, 1.0}, New Object() {1.5, 2.0}}
+        For Each pValues As Object() In {New Object() {0.5, -0.25}, New Object() {DBNull.Value, 1.0}, New Object() {1.5, DBNull.Value}}
             Dim pFeature As IFeature = Index.CreateFeature()
             pFeature.Value(1) = pValues(0)
             pFeature.Value(2) = pValues(1)
@@ -65,6 +65,12 @@ Public Class HostDocument
         Next
         pManager.AddAnchorProperties(pElement, pProps)
         Return pProps
+    End Function
+
+    ' The settings stored on the element.
+    Public Shared Function StoredSettings(ByVal pElement As IElement) As IPropertySet
+        Dim pProps As IPropertySet = CType(CType(pElement, IElementProperties).CustomProperty, IPropertySet)
+        Return CType(CType(pProps.GetProperty("SelriNexProperties"), IPropertySet).GetProperty("AnchorProperties"), IPropertySet)
     End Function
 
     ' XMin and YMin of the element's bounds.
