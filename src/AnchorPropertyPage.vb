@@ -188,10 +188,10 @@ Public Class AnchorPropertyPage
                     Case "SectionTemplate"
                         Dim Layout As New FENDEVEXBookLayouts.FENDEVEXBookLayoutManager
                         Dim lDefaultPage As Int32 = Layout.TemplateDefaultPage(sKey)
-                        Dim lStartPage As Int32 = Layout.SectionStartingPageNumber(Layout.ParentSectionKey(sKey))
                         ' A section template's default page is counted from its section's first
-                        ' page, so start 10 and default page 3 give page 12.
-                        anchorElement.AnchorElement(lStartPage + lDefaultPage - 1)
+                        ' page; AnchorElement adds the section's start, so start 10 and default
+                        ' page 3 give page 12.
+                        anchorElement.AnchorElement(lDefaultPage)
                         Layout = Nothing
                     Case Else
                         ' Any other layout type anchors against page 1.
