@@ -178,20 +178,13 @@ Namespace ESRI.ArcGIS.Carto
         End Sub
     End Class
 
+    ' A letter page, 8.5 x 11 inches.
     Public Class Page
         Implements IPage
 
-        Private m_dWidth As Double = 8.5
-        Private m_dHeight As Double = 11
-
-        Public Sub PutCustomSize(ByVal Width As Double, ByVal Height As Double)
-            m_dWidth = Width
-            m_dHeight = Height
-        End Sub
-
         Public Sub QuerySize(ByRef Width As Double, ByRef Height As Double) Implements IPage.QuerySize
-            Width = m_dWidth
-            Height = m_dHeight
+            Width = 8.5
+            Height = 11
         End Sub
     End Class
 
