@@ -1258,8 +1258,8 @@ SkipTestingFrameForMapSeries:
     Private Sub lstElementNames_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstElementNames.SelectedIndexChanged
         If m_bInitializing = True Then Exit Sub
 
-        ' An empty item text is treated as no target.
-        If Len(Compatibility.VB6.Support.GetItemString(lstElementNames, lstElementNames.SelectedIndex)) > 0 Then
+        ' No selected item, or an empty item text, is treated as no target.
+        If lstElementNames.SelectedIndex >= 0 AndAlso Len(Compatibility.VB6.Support.GetItemString(lstElementNames, lstElementNames.SelectedIndex)) > 0 Then
             m_sElementName = Compatibility.VB6.Support.GetItemString(lstElementNames, lstElementNames.SelectedIndex)
         Else
             m_sElementName = "<None>"

@@ -4,9 +4,8 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
     Public Module Support
 
-        ' The text of a list item, "" for an index outside the list.
+        ' The text of a list item; an index outside the list throws.
         Public Function GetItemString(ByVal LB As ListBox, ByVal Index As Integer) As String
-            If Index < 0 OrElse Index >= LB.Items.Count Then Return ""
             Return LB.GetItemText(LB.Items(Index))
         End Function
 

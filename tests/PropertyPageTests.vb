@@ -130,6 +130,11 @@ Public Class PropertyPageTests
         Assert.AreEqual("<None>", Items(m_Page.cmdHFieldAll.Items))
         m_Page.Apply()
         Assert.AreEqual("Layout", HostDocument.StoredSettings(m_Host.Title).GetProperty("AnchorType"))
+        m_Page.lstElementNames.ClearSelected()
+        m_Page.OptAnchorToElement.Checked = True
+        m_Page.Apply()
+        Assert.AreEqual("NamedElement", HostDocument.StoredSettings(m_Host.Title).GetProperty("AnchorType"))
+        Assert.AreEqual("<None>", HostDocument.StoredSettings(m_Host.Title).GetProperty("ElementName"))
     End Sub
 
     <Test>
