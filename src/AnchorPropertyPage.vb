@@ -867,7 +867,7 @@ SkipTestingFrameForMapSeries:
         pObj = CreateObject("esriFramework.AppRef")
         pApp = DirectCast(pObj, IApplication)
         pMxDoc = DirectCast(pApp.Document, IMxDocument)
-        pAV = pMxDoc.ActiveView
+        pAV = DirectCast(pMxDoc.PageLayout, IActiveView)
 
         Dim pPageLayout As IPageLayout
         Dim pPage As IPage
@@ -878,7 +878,7 @@ SkipTestingFrameForMapSeries:
         Dim pElementEnv As IEnvelope ' In PageUnits
         pElementEnv = New EnvelopeClass
         ' Map frames are measured by the envelope of their outline; other elements by QueryBounds.
-        ' Both use the active view's screen display.
+        ' Both use the page layout's screen display, whichever view is active.
         If (TypeOf m_AnchorElement Is IMapFrame) Then
             Dim PolygonOutline As IPolygon ' In PageUnits
             PolygonOutline = New PolygonClass
@@ -980,7 +980,7 @@ SkipTestingFrameForMapSeries:
         pApp = DirectCast(pObj, IApplication)
         pMxDoc = DirectCast(pApp.Document, IMxDocument)
 
-        pAV = pMxDoc.ActiveView
+        pAV = DirectCast(pMxDoc.PageLayout, IActiveView)
 
         Dim pElementToEnv As IEnvelope ' In MapUnits
         pElementToEnv = New EnvelopeClass

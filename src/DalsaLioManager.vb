@@ -864,20 +864,19 @@ Public Class DalsaLioManager
         pObject = CreateObject("esriFramework.AppRef")
         pApp = pObject
         pMxDoc = pApp.Document
-        pActiveView = pMxDoc.ActiveView
-        ' Casts the active view to IPageLayout, so this only works while the layout view is
-        ' active.
+        ' The layout holds the element, whichever view is active.
+        pActiveView = pMxDoc.PageLayout
         pPageLayout = pActiveView
         pPage = pPageLayout.Page
-        pGraphicsContainer = pMxDoc.ActivatedView
+        pGraphicsContainer = pMxDoc.PageLayout
 
         ' Get paper size in Map units.
         pPage.QuerySize(dPaperW, dPaperH)
 
-        ' Get Bounds of element using Application.ActiveView.ScreenDisplay
+        ' Get Bounds of element using the layout's ScreenDisplay
         pEnv = New esriGeometry.Envelope
         ' Map frames are measured by the envelope of their outline and other elements by
-        ' QueryBounds. Both measure against the active view's screen display, so the envelope
+        ' QueryBounds. Both measure against the layout's screen display, so the envelope
         ' units match the page size read above.
         If TypeOf m_pElement Is esriCarto.IMapFrame Then
             pPolygon = New esriGeometry.Polygon
@@ -948,7 +947,7 @@ Public Class DalsaLioManager
         ' Update Element
         pGraphicsContainer.UpdateElement(m_pElement)
 
-        ' Refresh active view
+        ' Refresh the layout
         pActiveView.PartialRefresh(ESRI.ArcGIS.Carto.esriViewDrawPhase.esriViewGraphics, m_pElement, Nothing)
 
     End Sub
@@ -980,10 +979,10 @@ Public Class DalsaLioManager
         pObject = CreateObject("esriFramework.AppRef")
         pApp = pObject
         pMxDoc = pApp.Document
-        pActiveView = pMxDoc.ActiveView
-        pGraphicsContainer = pMxDoc.ActivatedView
+        pActiveView = pMxDoc.PageLayout
+        pGraphicsContainer = pMxDoc.PageLayout
 
-        ' Get Bounds of element using Application.ActiveView.ScreenDisplay
+        ' Get Bounds of element using the layout's ScreenDisplay
         pEnv = New esriGeometry.Envelope
         pEnv2 = New esriGeometry.Envelope
         ' Deterime if Anchor Element is a Point or Polygon, then anchor according
@@ -996,7 +995,7 @@ Public Class DalsaLioManager
             m_pElement.QueryBounds(pActiveView.ScreenDisplay, pEnv)
         End If
 
-        ' Get Bounds of element using Application.ActiveView.ScreenDisplay
+        ' Get Bounds of element using the layout's ScreenDisplay
         If TypeOf m_pAnchorToElement Is esriCarto.IMapFrame Then
             pPolygon = New esriGeometry.Polygon
             m_pAnchorToElement.QueryOutline(pActiveView.ScreenDisplay, pPolygon)
@@ -1058,7 +1057,7 @@ Public Class DalsaLioManager
         ' Update Element
         pGraphicsContainer.UpdateElement(m_pElement)
 
-        ' Refresh active view
+        ' Refresh the layout
         pActiveView.PartialRefresh(ESRI.ArcGIS.Carto.esriViewDrawPhase.esriViewGraphics, m_pElement, Nothing)
 
     End Sub

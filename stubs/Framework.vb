@@ -96,22 +96,28 @@ Namespace ESRI.ArcGIS.ArcMapUI
         End Property
     End Class
 
-    ' A map document shown in its layout view.
+    ' A map document shown in its layout view, or in the data view of a map when the host sets
+    ' that map as the active view.
     Public Class MxDocument
         Implements IMxDocument
 
         Public ReadOnly Property PageLayout As IPageLayout = New PageLayout() Implements IMxDocument.PageLayout
         Public ReadOnly Property Maps As IMaps = New Maps() Implements IMxDocument.Maps
+        Private m_ActiveView As IActiveView
 
-        Public ReadOnly Property ActiveView As IActiveView Implements IMxDocument.ActiveView
+        Public Property ActiveView As IActiveView Implements IMxDocument.ActiveView
             Get
-                Return CType(PageLayout, IActiveView)
+                If m_ActiveView Is Nothing Then Return CType(PageLayout, IActiveView)
+                Return m_ActiveView
             End Get
+            Set(ByVal value As IActiveView)
+                m_ActiveView = value
+            End Set
         End Property
 
         Public ReadOnly Property ActivatedView As IActiveView Implements IMxDocument.ActivatedView
             Get
-                Return CType(PageLayout, IActiveView)
+                Return ActiveView
             End Get
         End Property
     End Class
