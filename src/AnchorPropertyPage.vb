@@ -386,8 +386,7 @@ Public Class AnchorPropertyPage
         m_sAltAnchorPageRange = CStr(m_AnchorProperties.GetProperty("AltAnchorPageRange"))
         m_iAnchorFromAll = CShort(m_AnchorProperties.GetProperty("AnchorFromAll"))
         m_iAnchorToAll = CShort(m_AnchorProperties.GetProperty("AnchorToAll"))
-        ' Distances are stored as text by UpdateProperties. CDbl converts them back using the
-        ' current culture, and text that is not a number fails here.
+        ' UpdateProperties stores distances as numbers.
         m_dHDistanceAll = CDbl(m_AnchorProperties.GetProperty("HDistanceAll"))
         m_bHFromFieldAll = CBool(m_AnchorProperties.GetProperty("HFromFieldAll"))
         m_sHFieldNameAll = CStr(m_AnchorProperties.GetProperty("HFieldNameAll"))
@@ -690,19 +689,19 @@ SkipTestingFrameForMapSeries:
         m_AnchorProperties.SetProperty("AltAnchorPageRange", Me.txtPageRange.Text)
         m_AnchorProperties.SetProperty("AnchorFromAll", cmbAnchorFromAll.SelectedIndex)
         m_AnchorProperties.SetProperty("AnchorToAll", cmbAnchorToAll.SelectedIndex)
-        ' Distances are stored as the raw text of the box.
-        m_AnchorProperties.SetProperty("HDistanceAll", txtHDistanceAll.Text)
+        ' Distances are stored as numbers; a box that is empty or holds no number stores 0.
+        m_AnchorProperties.SetProperty("HDistanceAll", If(IsNumeric(txtHDistanceAll.Text), CDbl(txtHDistanceAll.Text), 0))
         m_AnchorProperties.SetProperty("HFromFieldAll", (chkHDistanceFieldAll.CheckState = System.Windows.Forms.CheckState.Checked))
         m_AnchorProperties.SetProperty("HFieldNameAll", cmdHFieldAll.Text)
-        m_AnchorProperties.SetProperty("VDistanceAll", txtVDistanceAll.Text)
+        m_AnchorProperties.SetProperty("VDistanceAll", If(IsNumeric(txtVDistanceAll.Text), CDbl(txtVDistanceAll.Text), 0))
         m_AnchorProperties.SetProperty("VFromFieldAll", (chkVDistanceFieldAll.CheckState = System.Windows.Forms.CheckState.Checked))
         m_AnchorProperties.SetProperty("VFieldNameAll", cmdVFieldAll.Text)
         m_AnchorProperties.SetProperty("AnchorFromAlt", cmbAnchorFromAlt.SelectedIndex)
         m_AnchorProperties.SetProperty("AnchorToAlt", cmbAnchorToAlt.SelectedIndex)
-        m_AnchorProperties.SetProperty("HDistanceAlt", txtHDistanceAlt.Text)
+        m_AnchorProperties.SetProperty("HDistanceAlt", If(IsNumeric(txtHDistanceAlt.Text), CDbl(txtHDistanceAlt.Text), 0))
         m_AnchorProperties.SetProperty("HFromFieldAlt", (chkHDistanceFieldAlt.CheckState = System.Windows.Forms.CheckState.Checked))
         m_AnchorProperties.SetProperty("HFieldNameAlt", cmdHFieldAlt.Text)
-        m_AnchorProperties.SetProperty("VDistanceAlt", txtVDistanceAlt.Text)
+        m_AnchorProperties.SetProperty("VDistanceAlt", If(IsNumeric(txtVDistanceAlt.Text), CDbl(txtVDistanceAlt.Text), 0))
         m_AnchorProperties.SetProperty("VFromFieldAlt", (chkVDistanceFieldAlt.CheckState = System.Windows.Forms.CheckState.Checked))
         m_AnchorProperties.SetProperty("VFieldNameAlt", cmdVFieldAlt.Text)
         m_AnchorProperties.SetProperty("AnchorPriority", cmbAnchorPriority.SelectedIndex)
@@ -1241,9 +1240,8 @@ SkipTestingFrameForMapSeries:
                 cmbAnchorToAlt.SelectedIndex = 6
         End Select
         ' The horizontal distance is negated and the vertical one copied, so 1.5 on the primary
-        ' tab becomes -1.5 here. CDbl throws if the primary text is not a number, and then nothing
-        ' below runs.
-        txtHDistanceAlt.Text = CStr(-CDbl(txtHDistanceAll.Text))
+        ' tab becomes -1.5 here. A primary text that is not a number counts as 0.
+        txtHDistanceAlt.Text = CStr(-If(IsNumeric(txtHDistanceAll.Text), CDbl(txtHDistanceAll.Text), 0))
         txtVDistanceAlt.Text = txtVDistanceAll.Text
         UpdateProperties()
     End Sub

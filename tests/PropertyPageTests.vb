@@ -109,9 +109,18 @@ Public Class PropertyPageTests
         m_Page.Apply()
         Dim pStored As IPropertySet = HostDocument.StoredSettings(m_Host.Title)
         Assert.AreEqual(2, pStored.GetProperty("AnchorPriority"))
-        Assert.AreEqual("1.5", pStored.GetProperty("HDistanceAll"))
-        Assert.AreEqual("0.5", pStored.GetProperty("VDistanceAll"))
+        Assert.AreEqual(1.5, pStored.GetProperty("HDistanceAll"))
+        Assert.AreEqual(0.5, pStored.GetProperty("VDistanceAll"))
         Assert.AreEqual(True, pStored.GetProperty("CanAnchor"))
+        ' A box left empty or holding no number stores 0, and the page opens again.
+        m_Page.txtHDistanceAll.Text = ""
+        m_Page.txtVDistanceAlt.Text = "abc"
+        m_Page.Apply()
+        Assert.AreEqual(0, HostDocument.StoredSettings(m_Host.Title).GetProperty("HDistanceAll"))
+        m_Form.Dispose()
+        Open(m_Host.Title)
+        Assert.AreEqual("0", m_Page.txtHDistanceAll.Text)
+        Assert.AreEqual("0", m_Page.txtVDistanceAlt.Text)
     End Sub
 
     <Test>
@@ -191,6 +200,9 @@ Public Class PropertyPageTests
         m_Page.cmdMakeHorizontalOpposite.PerformClick()
         Assert.AreEqual("Bottom Center", m_Page.cmbAnchorFromAlt.Text)
         Assert.AreEqual("Bottom Right", m_Page.cmbAnchorToAlt.Text)
+        m_Page.txtHDistanceAll.Text = ""
+        m_Page.cmdMakeHorizontalOpposite.PerformClick()
+        Assert.AreEqual("0", m_Page.txtHDistanceAlt.Text)
     End Sub
 
     ' Applies an edit with the given layout active; the All settings put the title's left edge at
