@@ -572,7 +572,7 @@ Public Class DalsaLioManager
                     ' feature, and that number is the one Anchor then works from.
                     iPageNumber = m_pMapSeriesManager.GetPageNumber(m_pFeature)
                 Else
-                    ' This condition shouldn't occur
+                    ' A page outside the series has no index feature
                     m_pFeature = Nothing
                 End If
             End If
@@ -707,7 +707,8 @@ Public Class DalsaLioManager
             iAnchorFrom = m_iAnchorFromAll
             iAnchorTo = m_iAnchorToAll
             ' Check if element is in a map series frame or not
-            If m_bIsFromMapSeriesFrame Then
+            ' A page outside the map series has no index feature, so the fixed distances apply.
+            If m_bIsFromMapSeriesFrame And Not m_pFeature Is Nothing Then
                 ' Get All horizontal distance
                 If m_bHFromFieldAll Then
                     ' Get All horizontal distance from attribute field
@@ -767,7 +768,7 @@ Public Class DalsaLioManager
             iAnchorFrom = m_iAnchorFromAlt
             iAnchorTo = m_iAnchorToAlt
             ' Check if element is in a map series frame or not
-            If m_bIsFromMapSeriesFrame Then
+            If m_bIsFromMapSeriesFrame And Not m_pFeature Is Nothing Then
                 ' Get Alt horizontal distance
                 If m_bHFromFieldAlt Then
                     ' Get Alt horizontal distance from attribute field
