@@ -44,40 +44,48 @@ Module General_Functions
         Dim bm As New Bitmap(width, height)
         Dim Graphics_Renamed As Graphics = Graphics.FromImage(bm)
         Dim hdc As IntPtr = Graphics_Renamed.GetHdc
-        Dim pGeometry As ESRI.ArcGIS.Geometry.IGeometry
-        Dim pEnv As ESRI.ArcGIS.Geometry.IEnvelope
-        pGeometry = Nothing
-        Dim iInset As Integer
-        iInset = 0
-        If Not (hdc = System.IntPtr.Zero) Then
-            pEnv = New ESRI.ArcGIS.Geometry.Envelope()
-            If TypeOf symbol Is ESRI.ArcGIS.Display.IMarkerSymbol Then
-                ' Marker, text and line symbols get only the lower half of the bitmap. With iInset
-                ' 0 and a 40 x 16 bitmap this is (0, 8)-(40, 16). Other symbols, such as fills,
-                ' use the whole bitmap.
-                pEnv.PutCoords(iInset, (height - iInset) / 2, width - iInset, height - iInset)
-            ElseIf TypeOf symbol Is ESRI.ArcGIS.Display.ITextSymbol Then
-                pEnv.PutCoords(iInset, (height - iInset) / 2, width - iInset, height - iInset)
-            ElseIf TypeOf symbol Is ESRI.ArcGIS.Display.ILineSymbol Or TypeOf symbol Is ESRI.ArcGIS.Display.ITextSymbol Then
-                pEnv.PutCoords(iInset, (height - iInset) / 2, width - iInset, height - iInset)
-            Else
-                pEnv.PutCoords(iInset, iInset, width - iInset, height - iInset)
+        Try
+            Dim pGeometry As ESRI.ArcGIS.Geometry.IGeometry
+            Dim pEnv As ESRI.ArcGIS.Geometry.IEnvelope
+            pGeometry = Nothing
+            Dim iInset As Integer
+            iInset = 0
+            If Not (hdc = System.IntPtr.Zero) Then
+                pEnv = New ESRI.ArcGIS.Geometry.Envelope()
+                If TypeOf symbol Is ESRI.ArcGIS.Display.IMarkerSymbol Then
+                    ' Marker, text and line symbols get only the lower half of the bitmap. With iInset
+                    ' 0 and a 40 x 16 bitmap this is (0, 8)-(40, 16). Other symbols, such as fills,
+                    ' use the whole bitmap.
+                    pEnv.PutCoords(iInset, (height - iInset) / 2, width - iInset, height - iInset)
+                ElseIf TypeOf symbol Is ESRI.ArcGIS.Display.ITextSymbol Then
+                    pEnv.PutCoords(iInset, (height - iInset) / 2, width - iInset, height - iInset)
+                ElseIf TypeOf symbol Is ESRI.ArcGIS.Display.ILineSymbol Or TypeOf symbol Is ESRI.ArcGIS.Display.ITextSymbol Then
+                    pEnv.PutCoords(iInset, (height - iInset) / 2, width - iInset, height - iInset)
+                Else
+                    pEnv.PutCoords(iInset, iInset, width - iInset, height - iInset)
+                End If
+                Dim pTrans As ESRI.ArcGIS.Geometry.ITransformation
+                pTrans = CreateTransFromDC(hdc, width, height)
+                pGeometry = General_Functions.CreateSymShape(symbol, pEnv)
+                If Not (pTrans Is Nothing) And Not (pGeometry Is Nothing) Then
+                    ' SetupDC, Draw and ResetDC must stay together in this order. Drawing needs the DC
+                    ' and transformation set first, and ResetDC lets go of the DC before it is
+                    ' released below.
+                    symbol.SetupDC(hdc, pTrans)
+                    symbol.Draw(pGeometry)
+                    symbol.ResetDC()
+                Else
+                    Err.Raise(-2147214496, "basDrawSymbol.DrawToDC", "Could not create required " & _
+                        "Transformation or Geometry for this draw operation.")
+                End If
             End If
-            Dim pTrans As ESRI.ArcGIS.Geometry.ITransformation
-            pTrans = CreateTransFromDC(hdc, width, height)
-            pGeometry = General_Functions.CreateSymShape(symbol, pEnv)
-            If Not (pTrans Is Nothing) And Not (pGeometry Is Nothing) Then
-                ' SetupDC, Draw and ResetDC must stay together in this order. Drawing needs the DC
-                ' and transformation set first, and ResetDC lets go of the DC before it is
-                ' released below.
-                symbol.SetupDC(hdc, pTrans)
-                symbol.Draw(pGeometry)
-                symbol.ResetDC()
-            Else
-                Err.Raise(-2147214496, "basDrawSymbol.DrawToDC", "Could not create required " & _
-                    "Transformation or Geometry for this draw operation.")
-            End If
-        End If
+        Catch
+            ' A failed draw returns no bitmap: the HDC and the Graphics are let go, then the bitmap.
+            Graphics_Renamed.ReleaseHdc(hdc)
+            Graphics_Renamed.Dispose()
+            bm.Dispose()
+            Throw
+        End Try
         ' The HDC has to be released before the Graphics is disposed and before the bitmap is
         ' returned. GDI drawing through the handle is not reliably in the bitmap until it is
         ' released. If the handle was zero, nothing was drawn and a blank bitmap of the requested
