@@ -71,7 +71,6 @@ Namespace ESRI.ArcGIS.ArcMapUI
         ReadOnly Property PageLayout As IPageLayout
         ReadOnly Property Maps As IMaps
         ReadOnly Property ActiveView As IActiveView
-        ReadOnly Property ActivatedView As IActiveView
     End Interface
 
     Public Class Maps
@@ -113,12 +112,6 @@ Namespace ESRI.ArcGIS.ArcMapUI
             Set(ByVal value As IActiveView)
                 m_ActiveView = value
             End Set
-        End Property
-
-        Public ReadOnly Property ActivatedView As IActiveView Implements IMxDocument.ActivatedView
-            Get
-                Return ActiveView
-            End Get
         End Property
     End Class
 
