@@ -48,14 +48,14 @@ Partial Class AnchorPropertyPage
         Me.cmbAnchorToAll = New System.Windows.Forms.ComboBox
         Me.Frame2 = New System.Windows.Forms.GroupBox
         Me.chkHDistanceFieldAll = New System.Windows.Forms.CheckBox
-        Me.cmdHFieldAll = New System.Windows.Forms.ComboBox
+        Me.cmbHFieldAll = New System.Windows.Forms.ComboBox
         Me.txtHDistanceAll = New System.Windows.Forms.TextBox
         Me.Label1_8 = New System.Windows.Forms.Label
         Me.Label1_7 = New System.Windows.Forms.Label
         Me.Label22 = New System.Windows.Forms.Label
         Me.Frame3 = New System.Windows.Forms.GroupBox
         Me.txtVDistanceAll = New System.Windows.Forms.TextBox
-        Me.cmdVFieldAll = New System.Windows.Forms.ComboBox
+        Me.cmbVFieldAll = New System.Windows.Forms.ComboBox
         Me.chkVDistanceFieldAll = New System.Windows.Forms.CheckBox
         Me.Label16 = New System.Windows.Forms.Label
         Me.Label1_5 = New System.Windows.Forms.Label
@@ -71,14 +71,14 @@ Partial Class AnchorPropertyPage
         Me.cmbAnchorToAlt = New System.Windows.Forms.ComboBox
         Me.Frame4 = New System.Windows.Forms.GroupBox
         Me.txtHDistanceAlt = New System.Windows.Forms.TextBox
-        Me.cmdHFieldAlt = New System.Windows.Forms.ComboBox
+        Me.cmbHFieldAlt = New System.Windows.Forms.ComboBox
         Me.chkHDistanceFieldAlt = New System.Windows.Forms.CheckBox
         Me.Label30 = New System.Windows.Forms.Label
         Me.Label1_6 = New System.Windows.Forms.Label
         Me.Label1_4 = New System.Windows.Forms.Label
         Me.Frame5 = New System.Windows.Forms.GroupBox
         Me.chkVDistanceFieldAlt = New System.Windows.Forms.CheckBox
-        Me.cmdVFieldAlt = New System.Windows.Forms.ComboBox
+        Me.cmbVFieldAlt = New System.Windows.Forms.ComboBox
         Me.txtVDistanceAlt = New System.Windows.Forms.TextBox
         Me.Label1_10 = New System.Windows.Forms.Label
         Me.Label1_9 = New System.Windows.Forms.Label
@@ -475,7 +475,7 @@ Partial Class AnchorPropertyPage
         '
         Me.Frame2.BackColor = System.Drawing.Color.Transparent
         Me.Frame2.Controls.Add(Me.chkHDistanceFieldAll)
-        Me.Frame2.Controls.Add(Me.cmdHFieldAll)
+        Me.Frame2.Controls.Add(Me.cmbHFieldAll)
         Me.Frame2.Controls.Add(Me.txtHDistanceAll)
         Me.Frame2.Controls.Add(Me.Label1_8)
         Me.Frame2.Controls.Add(Me.Label1_7)
@@ -505,19 +505,19 @@ Partial Class AnchorPropertyPage
         Me.chkHDistanceFieldAll.Text = "Get disatance from field:"
         Me.chkHDistanceFieldAll.UseVisualStyleBackColor = False
         '
-        'cmdHFieldAll
+        'cmbHFieldAll
         '
-        Me.cmdHFieldAll.BackColor = System.Drawing.SystemColors.Window
-        Me.cmdHFieldAll.Cursor = System.Windows.Forms.Cursors.Default
-        Me.cmdHFieldAll.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmdHFieldAll.Enabled = False
-        Me.cmdHFieldAll.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdHFieldAll.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cmdHFieldAll.Location = New System.Drawing.Point(185, 77)
-        Me.cmdHFieldAll.Name = "cmdHFieldAll"
-        Me.cmdHFieldAll.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdHFieldAll.Size = New System.Drawing.Size(167, 22)
-        Me.cmdHFieldAll.TabIndex = 38
+        Me.cmbHFieldAll.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbHFieldAll.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmbHFieldAll.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbHFieldAll.Enabled = False
+        Me.cmbHFieldAll.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbHFieldAll.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbHFieldAll.Location = New System.Drawing.Point(185, 77)
+        Me.cmbHFieldAll.Name = "cmbHFieldAll"
+        Me.cmbHFieldAll.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmbHFieldAll.Size = New System.Drawing.Size(167, 22)
+        Me.cmbHFieldAll.TabIndex = 38
         '
         'txtHDistanceAll
         '
@@ -577,7 +577,7 @@ Partial Class AnchorPropertyPage
         '
         Me.Frame3.BackColor = System.Drawing.Color.Transparent
         Me.Frame3.Controls.Add(Me.txtVDistanceAll)
-        Me.Frame3.Controls.Add(Me.cmdVFieldAll)
+        Me.Frame3.Controls.Add(Me.cmbVFieldAll)
         Me.Frame3.Controls.Add(Me.chkVDistanceFieldAll)
         Me.Frame3.Controls.Add(Me.Label16)
         Me.Frame3.Controls.Add(Me.Label1_5)
@@ -608,19 +608,19 @@ Partial Class AnchorPropertyPage
         Me.txtVDistanceAll.TabIndex = 44
         Me.txtVDistanceAll.Text = "Text1"
         '
-        'cmdVFieldAll
+        'cmbVFieldAll
         '
-        Me.cmdVFieldAll.BackColor = System.Drawing.SystemColors.Window
-        Me.cmdVFieldAll.Cursor = System.Windows.Forms.Cursors.Default
-        Me.cmdVFieldAll.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmdVFieldAll.Enabled = False
-        Me.cmdVFieldAll.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdVFieldAll.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cmdVFieldAll.Location = New System.Drawing.Point(186, 68)
-        Me.cmdVFieldAll.Name = "cmdVFieldAll"
-        Me.cmdVFieldAll.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdVFieldAll.Size = New System.Drawing.Size(167, 22)
-        Me.cmdVFieldAll.TabIndex = 43
+        Me.cmbVFieldAll.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbVFieldAll.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmbVFieldAll.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbVFieldAll.Enabled = False
+        Me.cmbVFieldAll.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbVFieldAll.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbVFieldAll.Location = New System.Drawing.Point(186, 68)
+        Me.cmbVFieldAll.Name = "cmbVFieldAll"
+        Me.cmbVFieldAll.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmbVFieldAll.Size = New System.Drawing.Size(167, 22)
+        Me.cmbVFieldAll.TabIndex = 43
         '
         'chkVDistanceFieldAll
         '
@@ -808,7 +808,7 @@ Partial Class AnchorPropertyPage
         '
         Me.Frame4.BackColor = System.Drawing.Color.Transparent
         Me.Frame4.Controls.Add(Me.txtHDistanceAlt)
-        Me.Frame4.Controls.Add(Me.cmdHFieldAlt)
+        Me.Frame4.Controls.Add(Me.cmbHFieldAlt)
         Me.Frame4.Controls.Add(Me.chkHDistanceFieldAlt)
         Me.Frame4.Controls.Add(Me.Label30)
         Me.Frame4.Controls.Add(Me.Label1_6)
@@ -839,19 +839,19 @@ Partial Class AnchorPropertyPage
         Me.txtHDistanceAlt.TabIndex = 57
         Me.txtHDistanceAlt.Text = "Text1"
         '
-        'cmdHFieldAlt
+        'cmbHFieldAlt
         '
-        Me.cmdHFieldAlt.BackColor = System.Drawing.SystemColors.Window
-        Me.cmdHFieldAlt.Cursor = System.Windows.Forms.Cursors.Default
-        Me.cmdHFieldAlt.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmdHFieldAlt.Enabled = False
-        Me.cmdHFieldAlt.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdHFieldAlt.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cmdHFieldAlt.Location = New System.Drawing.Point(185, 77)
-        Me.cmdHFieldAlt.Name = "cmdHFieldAlt"
-        Me.cmdHFieldAlt.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdHFieldAlt.Size = New System.Drawing.Size(167, 22)
-        Me.cmdHFieldAlt.TabIndex = 56
+        Me.cmbHFieldAlt.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbHFieldAlt.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmbHFieldAlt.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbHFieldAlt.Enabled = False
+        Me.cmbHFieldAlt.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbHFieldAlt.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbHFieldAlt.Location = New System.Drawing.Point(185, 77)
+        Me.cmbHFieldAlt.Name = "cmbHFieldAlt"
+        Me.cmbHFieldAlt.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmbHFieldAlt.Size = New System.Drawing.Size(167, 22)
+        Me.cmbHFieldAlt.TabIndex = 56
         '
         'chkHDistanceFieldAlt
         '
@@ -910,7 +910,7 @@ Partial Class AnchorPropertyPage
         '
         Me.Frame5.BackColor = System.Drawing.Color.Transparent
         Me.Frame5.Controls.Add(Me.chkVDistanceFieldAlt)
-        Me.Frame5.Controls.Add(Me.cmdVFieldAlt)
+        Me.Frame5.Controls.Add(Me.cmbVFieldAlt)
         Me.Frame5.Controls.Add(Me.txtVDistanceAlt)
         Me.Frame5.Controls.Add(Me.Label1_10)
         Me.Frame5.Controls.Add(Me.Label1_9)
@@ -940,19 +940,19 @@ Partial Class AnchorPropertyPage
         Me.chkVDistanceFieldAlt.Text = "Get disatance from field:"
         Me.chkVDistanceFieldAlt.UseVisualStyleBackColor = False
         '
-        'cmdVFieldAlt
+        'cmbVFieldAlt
         '
-        Me.cmdVFieldAlt.BackColor = System.Drawing.SystemColors.Window
-        Me.cmdVFieldAlt.Cursor = System.Windows.Forms.Cursors.Default
-        Me.cmdVFieldAlt.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmdVFieldAlt.Enabled = False
-        Me.cmdVFieldAlt.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdVFieldAlt.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cmdVFieldAlt.Location = New System.Drawing.Point(186, 68)
-        Me.cmdVFieldAlt.Name = "cmdVFieldAlt"
-        Me.cmdVFieldAlt.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdVFieldAlt.Size = New System.Drawing.Size(167, 22)
-        Me.cmdVFieldAlt.TabIndex = 63
+        Me.cmbVFieldAlt.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbVFieldAlt.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmbVFieldAlt.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbVFieldAlt.Enabled = False
+        Me.cmbVFieldAlt.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbVFieldAlt.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbVFieldAlt.Location = New System.Drawing.Point(186, 68)
+        Me.cmbVFieldAlt.Name = "cmbVFieldAlt"
+        Me.cmbVFieldAlt.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.cmbVFieldAlt.Size = New System.Drawing.Size(167, 22)
+        Me.cmbVFieldAlt.TabIndex = 63
         '
         'txtVDistanceAlt
         '
@@ -1147,14 +1147,14 @@ Partial Class AnchorPropertyPage
     Public WithEvents cmbAnchorToAll As System.Windows.Forms.ComboBox
     Public WithEvents Frame2 As System.Windows.Forms.GroupBox
     Public WithEvents chkHDistanceFieldAll As System.Windows.Forms.CheckBox
-    Public WithEvents cmdHFieldAll As System.Windows.Forms.ComboBox
+    Public WithEvents cmbHFieldAll As System.Windows.Forms.ComboBox
     Public WithEvents txtHDistanceAll As System.Windows.Forms.TextBox
     Public WithEvents Label1_8 As System.Windows.Forms.Label
     Public WithEvents Label1_7 As System.Windows.Forms.Label
     Public WithEvents Label22 As System.Windows.Forms.Label
     Public WithEvents Frame3 As System.Windows.Forms.GroupBox
     Public WithEvents txtVDistanceAll As System.Windows.Forms.TextBox
-    Public WithEvents cmdVFieldAll As System.Windows.Forms.ComboBox
+    Public WithEvents cmbVFieldAll As System.Windows.Forms.ComboBox
     Public WithEvents chkVDistanceFieldAll As System.Windows.Forms.CheckBox
     Public WithEvents Label16 As System.Windows.Forms.Label
     Public WithEvents Label1_5 As System.Windows.Forms.Label
@@ -1170,14 +1170,14 @@ Partial Class AnchorPropertyPage
     Public WithEvents cmbAnchorToAlt As System.Windows.Forms.ComboBox
     Public WithEvents Frame4 As System.Windows.Forms.GroupBox
     Public WithEvents txtHDistanceAlt As System.Windows.Forms.TextBox
-    Public WithEvents cmdHFieldAlt As System.Windows.Forms.ComboBox
+    Public WithEvents cmbHFieldAlt As System.Windows.Forms.ComboBox
     Public WithEvents chkHDistanceFieldAlt As System.Windows.Forms.CheckBox
     Public WithEvents Label30 As System.Windows.Forms.Label
     Public WithEvents Label1_6 As System.Windows.Forms.Label
     Public WithEvents Label1_4 As System.Windows.Forms.Label
     Public WithEvents Frame5 As System.Windows.Forms.GroupBox
     Public WithEvents chkVDistanceFieldAlt As System.Windows.Forms.CheckBox
-    Public WithEvents cmdVFieldAlt As System.Windows.Forms.ComboBox
+    Public WithEvents cmbVFieldAlt As System.Windows.Forms.ComboBox
     Public WithEvents txtVDistanceAlt As System.Windows.Forms.TextBox
     Public WithEvents Label1_10 As System.Windows.Forms.Label
     Public WithEvents Label1_9 As System.Windows.Forms.Label

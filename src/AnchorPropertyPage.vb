@@ -692,18 +692,18 @@ SkipTestingFrameForMapSeries:
         ' Distances are stored as numbers; a box that is empty or holds no number stores 0.
         m_AnchorProperties.SetProperty("HDistanceAll", If(IsNumeric(txtHDistanceAll.Text), CDbl(txtHDistanceAll.Text), 0))
         m_AnchorProperties.SetProperty("HFromFieldAll", (chkHDistanceFieldAll.CheckState = System.Windows.Forms.CheckState.Checked))
-        m_AnchorProperties.SetProperty("HFieldNameAll", cmdHFieldAll.Text)
+        m_AnchorProperties.SetProperty("HFieldNameAll", cmbHFieldAll.Text)
         m_AnchorProperties.SetProperty("VDistanceAll", If(IsNumeric(txtVDistanceAll.Text), CDbl(txtVDistanceAll.Text), 0))
         m_AnchorProperties.SetProperty("VFromFieldAll", (chkVDistanceFieldAll.CheckState = System.Windows.Forms.CheckState.Checked))
-        m_AnchorProperties.SetProperty("VFieldNameAll", cmdVFieldAll.Text)
+        m_AnchorProperties.SetProperty("VFieldNameAll", cmbVFieldAll.Text)
         m_AnchorProperties.SetProperty("AnchorFromAlt", cmbAnchorFromAlt.SelectedIndex)
         m_AnchorProperties.SetProperty("AnchorToAlt", cmbAnchorToAlt.SelectedIndex)
         m_AnchorProperties.SetProperty("HDistanceAlt", If(IsNumeric(txtHDistanceAlt.Text), CDbl(txtHDistanceAlt.Text), 0))
         m_AnchorProperties.SetProperty("HFromFieldAlt", (chkHDistanceFieldAlt.CheckState = System.Windows.Forms.CheckState.Checked))
-        m_AnchorProperties.SetProperty("HFieldNameAlt", cmdHFieldAlt.Text)
+        m_AnchorProperties.SetProperty("HFieldNameAlt", cmbHFieldAlt.Text)
         m_AnchorProperties.SetProperty("VDistanceAlt", If(IsNumeric(txtVDistanceAlt.Text), CDbl(txtVDistanceAlt.Text), 0))
         m_AnchorProperties.SetProperty("VFromFieldAlt", (chkVDistanceFieldAlt.CheckState = System.Windows.Forms.CheckState.Checked))
-        m_AnchorProperties.SetProperty("VFieldNameAlt", cmdVFieldAlt.Text)
+        m_AnchorProperties.SetProperty("VFieldNameAlt", cmbVFieldAlt.Text)
         m_AnchorProperties.SetProperty("AnchorPriority", cmbAnchorPriority.SelectedIndex)
 
         If chkAnchor.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -742,15 +742,15 @@ SkipTestingFrameForMapSeries:
         Dim bVDistanceAllLinger As Boolean = False
         Dim bVDistanceAltLinger As Boolean = False
 
-        cmdHFieldAll.Items.Clear()
-        cmdVFieldAll.Items.Clear()
-        cmdHFieldAlt.Items.Clear()
-        cmdVFieldAlt.Items.Clear()
+        cmbHFieldAll.Items.Clear()
+        cmbVFieldAll.Items.Clear()
+        cmbHFieldAlt.Items.Clear()
+        cmbVFieldAlt.Items.Clear()
 
-        cmdHFieldAll.Items.Add("<None>")
-        cmdVFieldAll.Items.Add("<None>")
-        cmdHFieldAlt.Items.Add("<None>")
-        cmdVFieldAlt.Items.Add("<None>")
+        cmbHFieldAll.Items.Add("<None>")
+        cmbVFieldAll.Items.Add("<None>")
+        cmbHFieldAlt.Items.Add("<None>")
+        cmbVFieldAlt.Items.Add("<None>")
 
         If m_bIsValidMapSeriesFrame = True Then
             Dim pIFields As IFields
@@ -760,10 +760,10 @@ SkipTestingFrameForMapSeries:
             For j = 0 To pIFields.FieldCount - 1
                 Select Case pIFields.Field(CInt(j)).Type
                     Case esriFieldType.esriFieldTypeSmallInteger, esriFieldType.esriFieldTypeInteger, esriFieldType.esriFieldTypeSingle, esriFieldType.esriFieldTypeDouble, esriFieldType.esriFieldTypeOID
-                        cmdHFieldAll.Items.Add(pIFields.Field(CInt(j)).Name)
-                        cmdVFieldAll.Items.Add(pIFields.Field(CInt(j)).Name)
-                        cmdHFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
-                        cmdVFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
+                        cmbHFieldAll.Items.Add(pIFields.Field(CInt(j)).Name)
+                        cmbVFieldAll.Items.Add(pIFields.Field(CInt(j)).Name)
+                        cmbHFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
+                        cmbVFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
 
                         If m_sHFieldNameAll = pIFields.Field(CInt(j)).Name Then
                             bHDistanceAllLinger = True
@@ -782,11 +782,11 @@ SkipTestingFrameForMapSeries:
 
             ' A count of 1 means only "<None>" is present. With no numeric fields the field
             ' options are disabled and unchecked, the same as when there is no map series frame.
-            If cmdVFieldAlt.Items.Count <= 1 Then
-                cmdHFieldAll.Enabled = False
-                cmdVFieldAll.Enabled = False
-                cmdHFieldAlt.Enabled = False
-                cmdVFieldAlt.Enabled = False
+            If cmbVFieldAlt.Items.Count <= 1 Then
+                cmbHFieldAll.Enabled = False
+                cmbVFieldAll.Enabled = False
+                cmbHFieldAlt.Enabled = False
+                cmbVFieldAlt.Enabled = False
                 chkHDistanceFieldAll.Enabled = False
                 chkVDistanceFieldAll.Enabled = False
                 chkHDistanceFieldAlt.Enabled = False
@@ -797,20 +797,20 @@ SkipTestingFrameForMapSeries:
                 chkHDistanceFieldAlt.CheckState = System.Windows.Forms.CheckState.Unchecked
                 chkVDistanceFieldAlt.CheckState = System.Windows.Forms.CheckState.Unchecked
             Else
-                cmdHFieldAll.Enabled = True
-                cmdVFieldAll.Enabled = True
-                cmdHFieldAlt.Enabled = True
-                cmdVFieldAlt.Enabled = True
+                cmbHFieldAll.Enabled = True
+                cmbVFieldAll.Enabled = True
+                cmbHFieldAlt.Enabled = True
+                cmbVFieldAlt.Enabled = True
                 chkHDistanceFieldAll.Enabled = True
                 chkVDistanceFieldAll.Enabled = True
                 chkHDistanceFieldAlt.Enabled = True
                 chkVDistanceFieldAlt.Enabled = True
             End If
         Else
-            cmdHFieldAll.Enabled = False
-            cmdVFieldAll.Enabled = False
-            cmdHFieldAlt.Enabled = False
-            cmdVFieldAlt.Enabled = False
+            cmbHFieldAll.Enabled = False
+            cmbVFieldAll.Enabled = False
+            cmbHFieldAlt.Enabled = False
+            cmbVFieldAlt.Enabled = False
             chkHDistanceFieldAll.Enabled = False
             chkVDistanceFieldAll.Enabled = False
             chkHDistanceFieldAlt.Enabled = False
@@ -826,24 +826,24 @@ SkipTestingFrameForMapSeries:
         ' A remembered field name is shown only if it is still a numeric field of the index layer;
         ' otherwise the list falls back to "<None>".
         If bHDistanceAllLinger = True Then
-            cmdHFieldAll.Text = m_sHFieldNameAll
+            cmbHFieldAll.Text = m_sHFieldNameAll
         Else
-            cmdHFieldAll.Text = "<None>"
+            cmbHFieldAll.Text = "<None>"
         End If
         If bVDistanceAllLinger = True Then
-            cmdVFieldAll.Text = m_sVFieldNameAll
+            cmbVFieldAll.Text = m_sVFieldNameAll
         Else
-            cmdVFieldAll.Text = "<None>"
+            cmbVFieldAll.Text = "<None>"
         End If
         If bHDistanceAltLinger = True Then
-            cmdHFieldAlt.Text = m_sHFieldNameAlt
+            cmbHFieldAlt.Text = m_sHFieldNameAlt
         Else
-            cmdHFieldAlt.Text = "<None>"
+            cmbHFieldAlt.Text = "<None>"
         End If
         If bVDistanceAltLinger = True Then
-            cmdVFieldAlt.Text = m_sVFieldNameAlt
+            cmbVFieldAlt.Text = m_sVFieldNameAlt
         Else
-            cmdVFieldAlt.Text = "<None>"
+            cmbVFieldAlt.Text = "<None>"
         End If
     End Sub
 
@@ -1184,11 +1184,11 @@ SkipTestingFrameForMapSeries:
         UpdateProperties()
 
     End Sub
-    Private Sub cmdHFieldAll_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdHFieldAll.SelectedIndexChanged
+    Private Sub cmbHFieldAll_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbHFieldAll.SelectedIndexChanged
         If m_bInitializing = True Then Exit Sub
         UpdateProperties()
     End Sub
-    Private Sub cmdHFieldAlt_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdHFieldAlt.SelectedIndexChanged
+    Private Sub cmbHFieldAlt_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbHFieldAlt.SelectedIndexChanged
         If m_bInitializing = True Then Exit Sub
         UpdateProperties()
     End Sub
@@ -1245,11 +1245,11 @@ SkipTestingFrameForMapSeries:
         txtVDistanceAlt.Text = txtVDistanceAll.Text
         UpdateProperties()
     End Sub
-    Private Sub cmdVFieldAll_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdVFieldAll.SelectedIndexChanged
+    Private Sub cmbVFieldAll_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbVFieldAll.SelectedIndexChanged
         If m_bInitializing = True Then Exit Sub
         UpdateProperties()
     End Sub
-    Private Sub cmdVFieldAlt_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdVFieldAlt.SelectedIndexChanged
+    Private Sub cmbVFieldAlt_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbVFieldAlt.SelectedIndexChanged
         If m_bInitializing = True Then Exit Sub
         UpdateProperties()
     End Sub
