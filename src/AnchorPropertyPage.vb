@@ -737,10 +737,10 @@ SkipTestingFrameForMapSeries:
     ''' </summary>
     Private Sub PopulateFieldCombos()
 
-        Dim bHDistanceAllLinger As Boolean = False
-        Dim bHDistanceAltLinger As Boolean = False
-        Dim bVDistanceAllLinger As Boolean = False
-        Dim bVDistanceAltLinger As Boolean = False
+        Dim bHDistanceAllFound As Boolean = False
+        Dim bHDistanceAltFound As Boolean = False
+        Dim bVDistanceAllFound As Boolean = False
+        Dim bVDistanceAltFound As Boolean = False
 
         cmbHFieldAll.Items.Clear()
         cmbVFieldAll.Items.Clear()
@@ -766,16 +766,16 @@ SkipTestingFrameForMapSeries:
                         cmbVFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
 
                         If m_sHFieldNameAll = pIFields.Field(CInt(j)).Name Then
-                            bHDistanceAllLinger = True
+                            bHDistanceAllFound = True
                         End If
                         If m_sVFieldNameAll = pIFields.Field(CInt(j)).Name Then
-                            bVDistanceAllLinger = True
+                            bVDistanceAllFound = True
                         End If
                         If m_sHFieldNameAlt = pIFields.Field(CInt(j)).Name Then
-                            bHDistanceAltLinger = True
+                            bHDistanceAltFound = True
                         End If
                         If m_sVFieldNameAlt = pIFields.Field(CInt(j)).Name Then
-                            bVDistanceAltLinger = True
+                            bVDistanceAltFound = True
                         End If
                 End Select
             Next j
@@ -825,22 +825,22 @@ SkipTestingFrameForMapSeries:
 
         ' A remembered field name is shown only if it is still a numeric field of the index layer;
         ' otherwise the list falls back to "<None>".
-        If bHDistanceAllLinger = True Then
+        If bHDistanceAllFound = True Then
             cmbHFieldAll.Text = m_sHFieldNameAll
         Else
             cmbHFieldAll.Text = "<None>"
         End If
-        If bVDistanceAllLinger = True Then
+        If bVDistanceAllFound = True Then
             cmbVFieldAll.Text = m_sVFieldNameAll
         Else
             cmbVFieldAll.Text = "<None>"
         End If
-        If bHDistanceAltLinger = True Then
+        If bHDistanceAltFound = True Then
             cmbHFieldAlt.Text = m_sHFieldNameAlt
         Else
             cmbHFieldAlt.Text = "<None>"
         End If
-        If bVDistanceAltLinger = True Then
+        If bVDistanceAltFound = True Then
             cmbVFieldAlt.Text = m_sVFieldNameAlt
         Else
             cmbVFieldAlt.Text = "<None>"
