@@ -230,11 +230,11 @@ Module General_Functions
 #Region "ArcGIS.FindElementByName"
     Public Function FindElementByName(ByRef pMxDoc As ESRI.ArcGIS.ArcMapUI.IMxDocument, ByRef sElementName As String) As ESRI.ArcGIS.Carto.IElement
         'PURPOSE:    RETURN AN IELEMENT GIVEN AN ELEMENT NAME
-        Dim pGeoDiv As ESRI.ArcGIS.Carto.IGraphicsContainer = pMxDoc.PageLayout
+        Dim pGraphicsContainer As ESRI.ArcGIS.Carto.IGraphicsContainer = pMxDoc.PageLayout
 
-        pGeoDiv.Reset()
+        pGraphicsContainer.Reset()
 
-        Dim pElement As ESRI.ArcGIS.Carto.IElement = pGeoDiv.Next()
+        Dim pElement As ESRI.ArcGIS.Carto.IElement = pGraphicsContainer.Next()
         Dim pElementProps As ESRI.ArcGIS.Carto.IElementProperties
         Dim pFoundElement As ESRI.ArcGIS.Carto.IElement
         Dim bFound As Boolean = False
@@ -278,7 +278,7 @@ Module General_Functions
             ' The Exit Do inside the group loop only leaves that inner loop, so this check is what
             ' stops the outer scan once a match has been found.
             If bFound Then Exit Do
-            pElement = pGeoDiv.Next()
+            pElement = pGraphicsContainer.Next()
         Loop
 
         ' Returns Nothing when no element has the name; the callers test for that.
