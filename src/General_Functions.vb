@@ -42,8 +42,8 @@ Module General_Functions
         'PURPOSE:    RETURN AN IMAGE FROM A .NET BITMAP OBJECT
         ' Create a new bitmap.
         Dim bm As New Bitmap(width, height)
-        Dim Graphics_Renamed As Graphics = Graphics.FromImage(bm)
-        Dim hdc As IntPtr = Graphics_Renamed.GetHdc
+        Dim bmGraphics As Graphics = Graphics.FromImage(bm)
+        Dim hdc As IntPtr = bmGraphics.GetHdc
         Try
             Dim pGeometry As ESRI.ArcGIS.Geometry.IGeometry
             Dim pEnv As ESRI.ArcGIS.Geometry.IEnvelope
@@ -81,8 +81,8 @@ Module General_Functions
             End If
         Catch
             ' A failed draw returns no bitmap: the HDC and the Graphics are let go, then the bitmap.
-            Graphics_Renamed.ReleaseHdc(hdc)
-            Graphics_Renamed.Dispose()
+            bmGraphics.ReleaseHdc(hdc)
+            bmGraphics.Dispose()
             bm.Dispose()
             Throw
         End Try
@@ -90,8 +90,8 @@ Module General_Functions
         ' returned. GDI drawing through the handle is not reliably in the bitmap until it is
         ' released. If the handle was zero, nothing was drawn and a blank bitmap of the requested
         ' size is returned.
-        Graphics_Renamed.ReleaseHdc(hdc)
-        Graphics_Renamed.Dispose()
+        bmGraphics.ReleaseHdc(hdc)
+        bmGraphics.Dispose()
         ' The caller owns the returned bitmap and is responsible for disposing of it.
         Return bm
     End Function
