@@ -221,9 +221,7 @@ Module General_Functions
         ' A map that has no frame on the page layout also ends up here.
         If pFrameElement Is Nothing Then Err.Raise(-2147220991, "GeneralFunctions.FindDataFrame", "DataFrame Not found.")
 
-        Dim pMapFrame As ESRI.ArcGIS.Carto.IMapFrame = pFrameElement
-        FindDataFrame = pMapFrame
-        Return FindDataFrame
+        Return pFrameElement
     End Function
 #End Region
 
@@ -290,18 +288,17 @@ Module General_Functions
     Public Function FindMap(ByRef pDoc As ESRI.ArcGIS.ArcMapUI.IMxDocument, ByRef sFrameName As String) As ESRI.ArcGIS.Carto.IMap
         'PURPOSE:    RETURN A REFERENCE TO AN IMAP INTERFACE GIVEN A DATAFRAME NAME
         Dim i As Integer
-        Dim pFrameMap, pMap As ESRI.ArcGIS.Carto.IMap
+        Dim pMap As ESRI.ArcGIS.Carto.IMap
         pMap = Nothing
-        ' The first map whose name matches exactly is returned. When none matches, pFrameMap is
-        ' never assigned and Nothing is returned.
+        ' The first map whose name matches exactly is returned. When none matches, pMap stays
+        ' Nothing and Nothing is returned.
         For i = 0 To pDoc.Maps.Count - 1
             If pDoc.Maps.Item(i).Name = sFrameName Then
                 pMap = pDoc.Maps.Item(i)
                 Exit For
             End If
         Next
-        If Not pMap Is Nothing Then pFrameMap = pMap
-        Return pFrameMap
+        Return pMap
     End Function
 #End Region
 
