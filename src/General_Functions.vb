@@ -75,7 +75,7 @@ Module General_Functions
                     symbol.Draw(pGeometry)
                     symbol.ResetDC()
                 Else
-                    Err.Raise(-2147214496, "basDrawSymbol.DrawToDC", "Could not create required " & _
+                    Err.Raise(vbObjectError + 7008, "basDrawSymbol.DrawToDC", "Could not create required " & _
                         "Transformation or Geometry for this draw operation.")
                 End If
             End If
@@ -157,7 +157,7 @@ Module General_Functions
             pSelriNexProperties = CType(pProps.GetProperty("SelriNexProperties"), ESRI.ArcGIS.esriSystem.IPropertySet)
             GetAnchorProperties = CType(pSelriNexProperties.GetProperty("AnchorProperties"), ESRI.ArcGIS.esriSystem.IPropertySet)
         Else
-            Err.Raise(-2147220991, "AnchorProperties.GetAnchorProperties", "Element has no anchor properties.")
+            Err.Raise(vbObjectError + 513, "AnchorProperties.GetAnchorProperties", "Element has no anchor properties.")
         End If
     End Function
 
@@ -219,7 +219,7 @@ Module General_Functions
         pFrameElement = pFrameMapGraphicsContainer.FindFrame(pFrameMap)
 
         ' A map that has no frame on the page layout also ends up here.
-        If pFrameElement Is Nothing Then Err.Raise(-2147220991, "GeneralFunctions.FindDataFrame", "DataFrame Not found.")
+        If pFrameElement Is Nothing Then Err.Raise(vbObjectError + 513, "GeneralFunctions.FindDataFrame", "DataFrame Not found.")
 
         Return pFrameElement
     End Function
