@@ -148,7 +148,6 @@ Public Class AnchorPropertyPage
             If TypeOf vObject Is ESRI.ArcGIS.Carto.IElement Then
                 Dim pElement As ESRI.ArcGIS.Carto.IElement = DirectCast(vObject, ESRI.ArcGIS.Carto.IElement)
                 bHasAnchorProperties = HasAnchorProperties(pElement)
-                vObject = pElement
                 If bHasAnchorProperties = True Then
                     Applies = True
                     Exit Function
@@ -166,7 +165,7 @@ Public Class AnchorPropertyPage
             Dim objCopy As ESRI.ArcGIS.esriSystem.IObjectCopy = New ESRI.ArcGIS.esriSystem.ObjectCopyClass
             ' The element receives its own copy, so edits made on the page after Apply do not
             ' change what it already stores.
-            Dim anchorProperties As IPropertySet = CType(objCopy.Copy(CType(m_AnchorProperties, Object)), IPropertySet)
+            Dim anchorProperties As IPropertySet = CType(objCopy.Copy(m_AnchorProperties), IPropertySet)
             SetAnchorProperties(m_AnchorElement, anchorProperties)
             Dim anchorElement As New DalsaLioManager
 
@@ -319,19 +318,15 @@ Public Class AnchorPropertyPage
             If TypeOf vObject Is ESRI.ArcGIS.Carto.IElement Then
                 Dim pElement As ESRI.ArcGIS.Carto.IElement = DirectCast(vObject, ESRI.ArcGIS.Carto.IElement)
                 bHasAnchorProperties = HasAnchorProperties(pElement)
-                vObject = pElement
                 If bHasAnchorProperties = True Then
-                    m_AnchorElement = DirectCast(vObject, ESRI.ArcGIS.Carto.IElement)
+                    m_AnchorElement = pElement
 
                     ' Load up m_AnchorProperties
-                    pElement = DirectCast(vObject, ESRI.ArcGIS.Carto.IElement)
                     Dim anchorProperties As IPropertySet = GetAnchorProperties(pElement)
-                    vObject = pElement
                     ' Get a copy of the property set
-                    Dim pObjectSource As IPropertySet = anchorProperties
                     Dim objCopy As ESRI.ArcGIS.esriSystem.IObjectCopy = New ESRI.ArcGIS.esriSystem.ObjectCopyClass
                     ' The page edits a copy, so changes reach the element only through Apply.
-                    m_AnchorProperties = CType(objCopy.Copy(CType(pObjectSource, Object)), IPropertySet)
+                    m_AnchorProperties = CType(objCopy.Copy(anchorProperties), IPropertySet)
                 End If
             End If
             vObject = objects.Next()
