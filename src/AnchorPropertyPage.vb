@@ -506,14 +506,14 @@ Public Class AnchorPropertyPage
         ' anchoring.
         lstElementNames.Enabled = (m_sAnchorType = "NamedElement")
 
-        Dim j As Object
+        Dim j As Integer
 
         ' Matching ignores letter case. With duplicate names the last match is selected; with no
         ' match nothing is selected.
         For j = 0 To lstElementNames.Items.Count - 1
-            If StrComp(m_sElementName, Compatibility.VB6.Support.GetItemString(lstElementNames, CInt(j)), CompareMethod.Text) = 0 Then
+            If StrComp(m_sElementName, Compatibility.VB6.Support.GetItemString(lstElementNames, j), CompareMethod.Text) = 0 Then
 
-                lstElementNames.SelectedIndex = CInt(j)
+                lstElementNames.SelectedIndex = j
 
             End If
         Next j
@@ -750,26 +750,26 @@ SkipTestingFrameForMapSeries:
         If m_bIsValidMapSeriesFrame = True Then
             Dim pIFields As IFields
             pIFields = m_pIndexLayer.FeatureClass.Fields
-            Dim j As Object
+            Dim j As Integer
 
             For j = 0 To pIFields.FieldCount - 1
-                Select Case pIFields.Field(CInt(j)).Type
+                Select Case pIFields.Field(j).Type
                     Case esriFieldType.esriFieldTypeSmallInteger, esriFieldType.esriFieldTypeInteger, esriFieldType.esriFieldTypeSingle, esriFieldType.esriFieldTypeDouble, esriFieldType.esriFieldTypeOID
-                        cmbHFieldAll.Items.Add(pIFields.Field(CInt(j)).Name)
-                        cmbVFieldAll.Items.Add(pIFields.Field(CInt(j)).Name)
-                        cmbHFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
-                        cmbVFieldAlt.Items.Add(pIFields.Field(CInt(j)).Name)
+                        cmbHFieldAll.Items.Add(pIFields.Field(j).Name)
+                        cmbVFieldAll.Items.Add(pIFields.Field(j).Name)
+                        cmbHFieldAlt.Items.Add(pIFields.Field(j).Name)
+                        cmbVFieldAlt.Items.Add(pIFields.Field(j).Name)
 
-                        If m_sHFieldNameAll = pIFields.Field(CInt(j)).Name Then
+                        If m_sHFieldNameAll = pIFields.Field(j).Name Then
                             bHDistanceAllFound = True
                         End If
-                        If m_sVFieldNameAll = pIFields.Field(CInt(j)).Name Then
+                        If m_sVFieldNameAll = pIFields.Field(j).Name Then
                             bVDistanceAllFound = True
                         End If
-                        If m_sHFieldNameAlt = pIFields.Field(CInt(j)).Name Then
+                        If m_sHFieldNameAlt = pIFields.Field(j).Name Then
                             bHDistanceAltFound = True
                         End If
-                        If m_sVFieldNameAlt = pIFields.Field(CInt(j)).Name Then
+                        If m_sVFieldNameAlt = pIFields.Field(j).Name Then
                             bVDistanceAltFound = True
                         End If
                 End Select
