@@ -233,9 +233,8 @@ Namespace ESRI.ArcGIS.Carto
         End Sub
     End Class
 
-    ' A map; as the active view it is the data view, which draws nothing here.
     Public Class Map
-        Implements IMap, IActiveView
+        Implements IMap
 
         Private ReadOnly m_Layers As New List(Of ILayer)
 
@@ -256,15 +255,6 @@ Namespace ESRI.ArcGIS.Carto
                 Return m_Layers(Index)
             End Get
         End Property
-
-        Public ReadOnly Property ScreenDisplay As IScreenDisplay Implements IActiveView.ScreenDisplay
-            Get
-                Return Nothing
-            End Get
-        End Property
-
-        Public Sub PartialRefresh(ByVal phase As esriViewDrawPhase, ByVal data As Object, ByVal envelope As IEnvelope) Implements IActiveView.PartialRefresh
-        End Sub
     End Class
 
     Public Class FeatureLayer

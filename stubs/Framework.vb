@@ -70,7 +70,6 @@ Namespace ESRI.ArcGIS.ArcMapUI
     Public Interface IMxDocument
         ReadOnly Property PageLayout As IPageLayout
         ReadOnly Property Maps As IMaps
-        ReadOnly Property ActiveView As IActiveView
     End Interface
 
     Public Class Maps
@@ -95,24 +94,12 @@ Namespace ESRI.ArcGIS.ArcMapUI
         End Property
     End Class
 
-    ' A map document shown in its layout view, or in the data view of a map when the host sets
-    ' that map as the active view.
+    ' A map document with its page layout and its maps.
     Public Class MxDocument
         Implements IMxDocument
 
         Public ReadOnly Property PageLayout As IPageLayout = New PageLayout() Implements IMxDocument.PageLayout
         Public ReadOnly Property Maps As IMaps = New Maps() Implements IMxDocument.Maps
-        Private m_ActiveView As IActiveView
-
-        Public Property ActiveView As IActiveView Implements IMxDocument.ActiveView
-            Get
-                If m_ActiveView Is Nothing Then Return CType(PageLayout, IActiveView)
-                Return m_ActiveView
-            End Get
-            Set(ByVal value As IActiveView)
-                m_ActiveView = value
-            End Set
-        End Property
     End Class
 
 End Namespace

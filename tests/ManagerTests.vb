@@ -123,7 +123,6 @@ Public Class ManagerTests
         HostDocument.AnchorSettings(m_Host.Title, "AnchorFromAll", 8, "AnchorToAll", 0, "HDistanceAll", 3, "VDistanceAll", -1)
         AnchorOn(m_Host.Title, 1)
         HostDocument.AssertAt(m_Host.Title, 1, 10)
-        m_Host.Doc.ActiveView = m_Host.Frame.Map ' the data view is active
         HostDocument.AnchorSettings(m_Host.Frame, "AnchorFromAll", 2, "AnchorToAll", 6)
         AnchorOn(m_Host.Frame, 1)
         HostDocument.AssertAt(m_Host.Frame, -6, -3)
@@ -138,7 +137,6 @@ Public Class ManagerTests
         HostDocument.AnchorSettings(m_Host.Title, "AnchorType", "NamedElement", "ElementName", "Main Map", "AnchorFromAll", 4, "AnchorToAll", 5, "HDistanceAll", 1)
         AnchorOn(m_Host.Title, 1)
         HostDocument.AssertAt(m_Host.Title, 7, 4)
-        m_Host.Doc.ActiveView = m_Host.Frame.Map ' the data view is active
         HostDocument.AnchorSettings(m_Host.Title, "AnchorType", "NamedElement", "ElementName", "Main Map", "AnchorFromAll", 2, "AnchorToAll", 7)
         AnchorOn(m_Host.Title, 1)
         HostDocument.AssertAt(m_Host.Title, 2, 2)

@@ -164,7 +164,6 @@ Public Class PropertyPageTests
         HostDocument.AnchorSettings(m_Host.Title, "AnchorFromAll", 8, "AnchorToAll", 4)
         Open(m_Host.Title)
         m_Page.sstabAnchorProperties.SelectedIndex = 1
-        m_Host.Doc.ActiveView = m_Host.Frame.Map ' the data view is active
         m_Page.cmdGetCurrentXYPrimary.PerformClick()
         Assert.AreEqual("-0.25", m_Page.txtHDistanceAll.Text)
         Assert.AreEqual("1.50", m_Page.txtVDistanceAll.Text)
